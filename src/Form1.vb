@@ -13,7 +13,7 @@ Public Class Form1
         Button1.Enabled = False
         Button2.Enabled = True
         Me.WindowState = FormWindowState.Minimized
-        y = 0
+        y = -1
         GetData()
         ' GetData must run first to set PortName.
         SerialPort1.Open()
@@ -43,8 +43,8 @@ Public Class Form1
 
     Private Sub Outit()
         y = y + 1
-        ' y advances before use, so with x = 3 lines show as 1, 2, 0, 1... With no data lines,
-        ' data(y) throws.
+        ' Start sets y to -1 and it advances before use, so with x = 3 lines show as 0, 1, 2, 0...
+        ' With no data lines, data(y) throws.
         If y = x Then y = 0
         Dim outdat As String = CStr(data(y))
         SerialPort1.Write(Chr(12))
