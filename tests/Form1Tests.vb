@@ -40,7 +40,7 @@ Public Class Form1Tests
             ' Each Chr(12) starts a line, so the first is empty and a screen is whole once the next begins.
             Dim expected = {""}.Concat(lines).Concat({lines(0)}).ToArray()
             Dim deadline = Now.AddSeconds(20)
-            Do While screens.Count <= expected.Length AndAlso Now < deadline
+            Do While screens.Count < expected.Length AndAlso Now < deadline
                 Application.DoEvents()
                 Thread.Sleep(10)
             Loop
