@@ -23,14 +23,14 @@ Public Class Form1
     Private Sub GetData()
         ' Layout: port name, interval in ms, per-character delay in ms, then one display line per
         ' row.
-        Dim infil As New IO.StreamReader("DemoData.txt")
-        SerialPort1.PortName = infil.ReadLine
-        Timer1.Interval = CInt(infil.ReadLine)
-        interdelay = CInt(infil.ReadLine)
-        Do While infil.EndOfStream = False
-            data.Add(infil.ReadLine)
-        Loop
-        infil.Close()
+        Using infil As New IO.StreamReader("DemoData.txt")
+            SerialPort1.PortName = infil.ReadLine
+            Timer1.Interval = CInt(infil.ReadLine)
+            interdelay = CInt(infil.ReadLine)
+            Do While infil.EndOfStream = False
+                data.Add(infil.ReadLine)
+            Loop
+        End Using
         x = data.Count
     End Sub
 
@@ -41,17 +41,17 @@ Public Class Form1
         Outit()
     End Sub
 
-    Private Sub Outit()
+    Private Async Sub Outit()
         y = y + 1
         ' Start sets y to -1 and it advances before use, so with x = 3 lines show as 0, 1, 2, 0...
-        ' With no data lines, data(y) throws.
+        ' With no data lines only the clear is sent.
         If y = x Then y = 0
-        Dim outdat As String = CStr(data(y))
+        Dim outdat As String = If(x = 0, "", CStr(data(y)))
         SerialPort1.Write(Chr(12))
         For i = 1 To outdat.Length
             SerialPort1.Write(Mid(outdat, i, 1))
             If interdelay = 0 Then Continue For
-            Thread.Sleep(interdelay)
+            Await Tasks.Task.Delay(interdelay)
         Next
         Timer1.Start()
     End Sub
